@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Module Algorithms
+Public Module Algorithms
     '=========================================================================================
     ' determine orientation of three points
     Public Function orientation(ByRef p1 As clsTopPnt, ByRef p2 As clsTopPnt, ByRef q As clsTopPnt) As Integer
