@@ -29,10 +29,9 @@ Public Module Algorithms
     Public Function detSign(ByVal x1#, ByVal y1#, ByVal x2#, ByVal y2#) As Integer
         ' Returns the sign of x1*y2 - y1*x2 as -1, 0 or 1. The arguments are ByVal, so reordering
         ' them does not reach the caller. s collects the sign changes from those reorderings.
-        Dim count_Renamed&, s%
-        Dim q#, r#
+        Dim s%
+        Dim q#
 
-        count_Renamed = 0
         s = 1    ' initialize sign of the determinant 
 
         Dim tmp#
@@ -147,7 +146,7 @@ Public Module Algorithms
             Exit Function
         End If
 
-18:     count_Renamed = count_Renamed + 1
+18:
         ' Subtracting q times row one from row two leaves the determinant unchanged and brings x2
         ' into [0, x1), so the sign follows from the remainders without forming x1*y2 or y1*x2.
         q = Math.Floor(x2 / x1)
