@@ -122,7 +122,7 @@ Public Module Algorithms
         If 0 < x1 Then
             If 0 < x2 Then
                 If x1 <= x2 Then
-                    GoTo 18
+                    GoTo ReduceRows
                 Else
                     detSign = s
                     Exit Function
@@ -140,13 +140,13 @@ Public Module Algorithms
                 s = -s
                 x1 = -x1
                 x2 = -x2
-                GoTo 18
+                GoTo ReduceRows
             End If
             detSign = -s
             Exit Function
         End If
 
-18:
+ReduceRows:
         ' Subtracting q times row one from row two leaves the determinant unchanged and brings x2
         ' into [0, x1), so the sign follows from the remainders without forming x1*y2 or y1*x2.
         q = Math.Floor(x2 / x1)
@@ -229,7 +229,7 @@ Public Module Algorithms
             detSign = -s
             Exit Function
         End If
-        GoTo 18
+        GoTo ReduceRows
 
 
     End Function
