@@ -245,7 +245,6 @@ ReduceRows:
                                     ByVal bEdgeDirection As Boolean _
                                     ) As Integer
 
-        Dim PI_ As Double = 4 * Math.Atan(1)
         Dim totPnts As Integer = 0
         Dim dX As Double, dY As Double, dr As Double
         Try
@@ -264,7 +263,7 @@ ReduceRows:
 
                     ' Equal start and end angles give a full circle, not an empty arc.
                     If ea <= sa Then
-                        ea += 2 * PI_
+                        ea += 2 * Math.PI
                     End If
 
                     ' For example, a quarter circle of 1.5708 rad gives incr 78, and the loop adds
@@ -289,7 +288,7 @@ ReduceRows:
                     ea = Math.Atan2(endPnt.y - cenPnt.y, endPnt.x - cenPnt.x)
 
                     If sa <= ea Then
-                        sa += 2 * PI_
+                        sa += 2 * Math.PI
                     End If
 
                     Dim incr As Integer = Math.Floor((sa - ea) / 0.02)
@@ -314,7 +313,7 @@ ReduceRows:
                     ea = Math.Atan2(endPnt.y - cenPnt.y, endPnt.x - cenPnt.x)
 
                     If ea <= sa Then
-                        ea += 2 * PI_
+                        ea += 2 * Math.PI
                     End If
 
                     Dim incr As Integer = Math.Floor((ea - sa) / 0.02)
@@ -334,7 +333,7 @@ ReduceRows:
                     ea = Math.Atan2(endPnt.y - cenPnt.y, endPnt.x - cenPnt.x)
 
                     If sa <= ea Then
-                        sa += 2 * PI_
+                        sa += 2 * Math.PI
                     End If
 
                     Dim incr As Integer = Math.Floor((sa - ea) / 0.02)
