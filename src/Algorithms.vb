@@ -276,7 +276,7 @@ ReduceRows:
                         Dim ang As Double = sa + i * 0.02
                         Dim X As Double = cenPnt.x + dr * Math.Cos(ang)
                         Dim Y As Double = cenPnt.y + dr * Math.Sin(ang)
-                        ringPointList.Add(New clsTopPnt(X, Y, 0))
+                        ringPointList.Add(New clsTopPnt(X, Y, PointType.Vertex))
                         totPnts += 1
                     Next
 
@@ -297,7 +297,7 @@ ReduceRows:
                         Dim ang As Double = sa - i * 0.02
                         Dim X As Double = cenPnt.x + dr * Math.Cos(ang)
                         Dim Y As Double = cenPnt.y + dr * Math.Sin(ang)
-                        ringPointList.Add(New clsTopPnt(X, Y, 0))
+                        ringPointList.Add(New clsTopPnt(X, Y, PointType.Vertex))
                         totPnts += 1
                     Next
 
@@ -322,7 +322,7 @@ ReduceRows:
                         Dim ang As Double = ea - i * 0.02
                         Dim X As Double = cenPnt.x + dr * Math.Cos(ang)
                         Dim Y As Double = cenPnt.y + dr * Math.Sin(ang)
-                        ringPointList.Add(New clsTopPnt(X, Y, 0))
+                        ringPointList.Add(New clsTopPnt(X, Y, PointType.Vertex))
                         totPnts += 1
                     Next
 
@@ -342,7 +342,7 @@ ReduceRows:
                         Dim ang As Double = ea + i * 0.02
                         Dim X As Double = cenPnt.x + dr * Math.Cos(ang)
                         Dim Y As Double = cenPnt.y + dr * Math.Sin(ang)
-                        ringPointList.Add(New clsTopPnt(X, Y, 0))
+                        ringPointList.Add(New clsTopPnt(X, Y, PointType.Vertex))
                         totPnts += 1
                     Next
 
