@@ -1,16 +1,16 @@
 ' A caller of the library: runs each of its jobs once and prints what they give.
 Module Program
     Sub Main()
-        Dim p1 As New clsTopPnt(0, 0, 0), p2 As New clsTopPnt(4, 0, 0)
-        Console.WriteLine("orientation, left turn: " & Algorithms.orientation(p1, p2, New clsTopPnt(4, 3, 0)))
-        Console.WriteLine("orientation, right turn: " & Algorithms.orientation(p1, p2, New clsTopPnt(4, -3, 0)))
-        Console.WriteLine("orientation, collinear: " & Algorithms.orientation(p1, p2, New clsTopPnt(8, 0, 0)))
+        Dim p1 As New clsTopPnt(0, 0, PointType.Vertex), p2 As New clsTopPnt(4, 0, PointType.Vertex)
+        Console.WriteLine("orientation, left turn: " & Algorithms.orientation(p1, p2, New clsTopPnt(4, 3, PointType.Vertex)))
+        Console.WriteLine("orientation, right turn: " & Algorithms.orientation(p1, p2, New clsTopPnt(4, -3, PointType.Vertex)))
+        Console.WriteLine("orientation, collinear: " & Algorithms.orientation(p1, p2, New clsTopPnt(8, 0, PointType.Vertex)))
 
         Dim x1 As Double = 4503599627370495
         Console.WriteLine("detSign of large integers: " & Algorithms.detSign(x1, x1 - 1, x1 - 1, x1 - 2))
 
         Dim ring As New List(Of clsTopPnt)
-        Dim added = Algorithms.addArcPoints(ring, New clsTopPnt(0, 0, PointType.ArcCenter), New clsTopPnt(10, 0, 0), New clsTopPnt(0, 10, 0), True)
+        Dim added = Algorithms.addArcPoints(ring, New clsTopPnt(0, 0, PointType.ArcCenter), New clsTopPnt(10, 0, PointType.Vertex), New clsTopPnt(0, 10, PointType.Vertex), True)
         Console.WriteLine($"addArcPoints, quarter circle: {added} points, first ({ring(0).x:F4}, {ring(0).y:F4}), last ({ring(added - 1).x:F4}, {ring(added - 1).y:F4})")
 
         Dim pt As New ESRI.ArcGIS.Geometry.Point() With {.X = 1, .Y = 2}

@@ -5,12 +5,12 @@ Public Class AlgorithmsTests
     <InlineData(4, -3, -1)>
     <InlineData(8, 0, 0)>
     Public Sub orientation_givesTheTurnOfThreePoints(qx As Double, qy As Double, expected As Integer)
-        Assert.Equal(expected, Algorithms.orientation(New clsTopPnt(0, 0, 0), New clsTopPnt(4, 0, 0), New clsTopPnt(qx, qy, 0)))
+        Assert.Equal(expected, Algorithms.orientation(New clsTopPnt(0, 0, PointType.Vertex), New clsTopPnt(4, 0, PointType.Vertex), New clsTopPnt(qx, qy, PointType.Vertex)))
     End Sub
 
     <Fact>
     Public Sub orientation_givesZeroForANothingPoint()
-        Assert.Equal(0, Algorithms.orientation(New clsTopPnt(0, 0, 0), Nothing, New clsTopPnt(4, 3, 0)))
+        Assert.Equal(0, Algorithms.orientation(New clsTopPnt(0, 0, PointType.Vertex), Nothing, New clsTopPnt(4, 3, PointType.Vertex)))
     End Sub
 
     <Fact>
@@ -33,7 +33,7 @@ Public Class AlgorithmsTests
 
     Private Shared Function quarterCircle(centreType As PointType, counterClockwise As Boolean, ByRef added As Integer) As List(Of clsTopPnt)
         Dim ring As New List(Of clsTopPnt)
-        added = Algorithms.addArcPoints(ring, New clsTopPnt(0, 0, centreType), New clsTopPnt(10, 0, 0), New clsTopPnt(0, 10, 0), counterClockwise)
+        added = Algorithms.addArcPoints(ring, New clsTopPnt(0, 0, centreType), New clsTopPnt(10, 0, PointType.Vertex), New clsTopPnt(0, 10, PointType.Vertex), counterClockwise)
         Return ring
     End Function
 
@@ -65,7 +65,7 @@ Public Class AlgorithmsTests
         Assert.Empty(quarterCircle(PointType.Vertex, True, added))
         Assert.Equal(0, added)
         Dim ring As New List(Of clsTopPnt)
-        Assert.Equal(0, Algorithms.addArcPoints(ring, Nothing, New clsTopPnt(10, 0, 0), New clsTopPnt(0, 10, 0), True))
+        Assert.Equal(0, Algorithms.addArcPoints(ring, Nothing, New clsTopPnt(10, 0, PointType.Vertex), New clsTopPnt(0, 10, PointType.Vertex), True))
         Assert.Empty(ring)
     End Sub
 
